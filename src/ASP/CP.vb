@@ -20,25 +20,25 @@ Public Class CP
     
     Private Shared __initialized As Boolean
     
-    Private Shared __BuildControl__control2_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Menu), "sknReports")
+    Private Shared __reportsMenuSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Menu), "sknReports")
     
-    Private Shared __BuildControl__control7_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Menu), "")
+    Private Shared __menuSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Menu), "")
     
-    Private Shared __BuildControl__control12_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.TextBox), "")
+    Private Shared __textBoxSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.TextBox), "")
     
-    Private Shared __BuildControl__control13_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Label), "")
+    Private Shared __labelSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Label), "")
     
-    Private Shared __BuildControl__control14_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Panel), "")
+    Private Shared __panelSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Panel), "")
     
-    Private Shared __BuildControl__control15_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Button), "")
+    Private Shared __buttonSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Button), "")
     
-    Private Shared __BuildControl__control16_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.DropDownList), "")
+    Private Shared __dropDownListSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.DropDownList), "")
     
-    Private Shared __BuildControl__control17_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.FileUpload), "")
+    Private Shared __fileUploadSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.FileUpload), "")
     
-    Private Shared __BuildControl__control18_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Label), "headertext")
+    Private Shared __headerTextLabelSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.Label), "headertext")
     
-    Private Shared __BuildControl__control19_skinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.GridView), "")
+    Private Shared __gridViewSkinKey As Object = System.Web.UI.PageTheme.CreateSkinKey(GetType(System.Web.UI.WebControls.GridView), "")
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Public Sub New()
@@ -54,16 +54,16 @@ Public Class CP
         ' An empty SkinID makes a skin the default for every control of that type that has no
         ' SkinID. "sknReports" applies only to a Menu that declares that SkinID. The two Label
         ' keys work the same way.
-        Me.__controlSkins(CP.__BuildControl__control2_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Menu), AddressOf Me.__BuildControl__control2)
-        Me.__controlSkins(CP.__BuildControl__control7_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Menu), AddressOf Me.__BuildControl__control7)
-        Me.__controlSkins(CP.__BuildControl__control12_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.TextBox), AddressOf Me.__BuildControl__control12)
-        Me.__controlSkins(CP.__BuildControl__control13_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Label), AddressOf Me.__BuildControl__control13)
-        Me.__controlSkins(CP.__BuildControl__control14_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Panel), AddressOf Me.__BuildControl__control14)
-        Me.__controlSkins(CP.__BuildControl__control15_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Button), AddressOf Me.__BuildControl__control15)
-        Me.__controlSkins(CP.__BuildControl__control16_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.DropDownList), AddressOf Me.__BuildControl__control16)
-        Me.__controlSkins(CP.__BuildControl__control17_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.FileUpload), AddressOf Me.__BuildControl__control17)
-        Me.__controlSkins(CP.__BuildControl__control18_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Label), AddressOf Me.__BuildControl__control18)
-        Me.__controlSkins(CP.__BuildControl__control19_skinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.GridView), AddressOf Me.__BuildControl__control19)
+        Me.__controlSkins(CP.__reportsMenuSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Menu), AddressOf Me.BuildReportsMenuSkin)
+        Me.__controlSkins(CP.__menuSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Menu), AddressOf Me.BuildMenuSkin)
+        Me.__controlSkins(CP.__textBoxSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.TextBox), AddressOf Me.BuildTextBoxSkin)
+        Me.__controlSkins(CP.__labelSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Label), AddressOf Me.BuildLabelSkin)
+        Me.__controlSkins(CP.__panelSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Panel), AddressOf Me.BuildPanelSkin)
+        Me.__controlSkins(CP.__buttonSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Button), AddressOf Me.BuildButtonSkin)
+        Me.__controlSkins(CP.__dropDownListSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.DropDownList), AddressOf Me.BuildDropDownListSkin)
+        Me.__controlSkins(CP.__fileUploadSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.FileUpload), AddressOf Me.BuildFileUploadSkin)
+        Me.__controlSkins(CP.__headerTextLabelSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.Label), AddressOf Me.BuildHeaderTextLabelSkin)
+        Me.__controlSkins(CP.__gridViewSkinKey) = New System.Web.UI.ControlSkin(GetType(System.Web.UI.WebControls.GridView), AddressOf Me.BuildGridViewSkin)
         If Not CP.__initialized Then
             CP.__initialized = True
         End If
@@ -92,36 +92,36 @@ Public Class CP
     End Property
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control3(ByVal __ctrl As System.Web.UI.WebControls.MenuItemStyle)
-        __ctrl.Width = New System.Web.UI.WebControls.Unit(135, System.Web.UI.WebControls.UnitType.Pixel)
+    Private Sub BuildReportsMenuStaticItemStyle(ByVal style As System.Web.UI.WebControls.MenuItemStyle)
+        style.Width = New System.Web.UI.WebControls.Unit(135, System.Web.UI.WebControls.UnitType.Pixel)
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control4(ByVal __ctrl As System.Web.UI.WebControls.MenuItemStyle)
-        __ctrl.Width = New System.Web.UI.WebControls.Unit(280, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
+    Private Sub BuildReportsMenuDynamicItemStyle(ByVal style As System.Web.UI.WebControls.MenuItemStyle)
+        style.Width = New System.Web.UI.WebControls.Unit(280, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control5(ByVal __ctrl As System.Web.UI.WebControls.Style)
+    Private Sub BuildReportsMenuStaticHoverStyle(ByVal style As System.Web.UI.WebControls.Style)
         ' FromArgb with three components gives an opaque colour (alpha 255). Each value goes
         ' through Byte, so anything outside 0 to 255 fails at the conversion instead of wrapping.
-        __ctrl.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
-        __ctrl.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
+        style.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
+        style.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
         ' The width is 0, so the solid style and colour draw nothing unless a page or style sheet
         ' sets a width.
-        __ctrl.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Width = New System.Web.UI.WebControls.Unit(135, System.Web.UI.WebControls.UnitType.Pixel)
+        style.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Width = New System.Web.UI.WebControls.Unit(135, System.Web.UI.WebControls.UnitType.Pixel)
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control6(ByVal __ctrl As System.Web.UI.WebControls.Style)
-        __ctrl.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
-        __ctrl.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
-        __ctrl.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Width = New System.Web.UI.WebControls.Unit(280, System.Web.UI.WebControls.UnitType.Pixel)
+    Private Sub BuildReportsMenuDynamicHoverStyle(ByVal style As System.Web.UI.WebControls.Style)
+        style.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
+        style.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
+        style.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Width = New System.Web.UI.WebControls.Unit(280, System.Web.UI.WebControls.UnitType.Pixel)
     End Sub
     
     ''' <summary>
@@ -129,7 +129,7 @@ Public Class CP
     ''' the key's type limits this skin to Menus.
     ''' </summary>
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control2(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildReportsMenuSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.Menu
         __ctrl = CType(ctrl,System.Web.UI.WebControls.Menu)
         __ctrl.Orientation = System.Web.UI.WebControls.Orientation.Horizontal
@@ -154,42 +154,42 @@ Public Class CP
         ' are added as inline values on top of it.
         __ctrl.DynamicMenuItemStyle.CssClass = "menuItem"
         __ctrl.StaticMenuItemStyle.CssClass = "menuItem"
-        Me.__BuildControl__control3(__ctrl.StaticMenuItemStyle)
-        Me.__BuildControl__control4(__ctrl.DynamicMenuItemStyle)
+        Me.BuildReportsMenuStaticItemStyle(__ctrl.StaticMenuItemStyle)
+        Me.BuildReportsMenuDynamicItemStyle(__ctrl.DynamicMenuItemStyle)
         ' The hover boxes repeat the item sizes: 135 wide static, 280 by 20 dynamic. Hovering then
         ' doesn't resize an item or shift its neighbours.
-        Me.__BuildControl__control5(__ctrl.StaticHoverStyle)
-        Me.__BuildControl__control6(__ctrl.DynamicHoverStyle)
+        Me.BuildReportsMenuStaticHoverStyle(__ctrl.StaticHoverStyle)
+        Me.BuildReportsMenuDynamicHoverStyle(__ctrl.DynamicHoverStyle)
         Return __ctrl
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control8(ByVal __ctrl As System.Web.UI.WebControls.MenuItemStyle)
-        __ctrl.Width = New System.Web.UI.WebControls.Unit(135, System.Web.UI.WebControls.UnitType.Pixel)
+    Private Sub BuildMenuStaticItemStyle(ByVal style As System.Web.UI.WebControls.MenuItemStyle)
+        style.Width = New System.Web.UI.WebControls.Unit(135, System.Web.UI.WebControls.UnitType.Pixel)
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control9(ByVal __ctrl As System.Web.UI.WebControls.MenuItemStyle)
-        __ctrl.Width = New System.Web.UI.WebControls.Unit(280, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
+    Private Sub BuildMenuDynamicItemStyle(ByVal style As System.Web.UI.WebControls.MenuItemStyle)
+        style.Width = New System.Web.UI.WebControls.Unit(280, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control10(ByVal __ctrl As System.Web.UI.WebControls.Style)
-        __ctrl.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
-        __ctrl.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
-        __ctrl.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Width = New System.Web.UI.WebControls.Unit(135, System.Web.UI.WebControls.UnitType.Pixel)
+    Private Sub BuildMenuStaticHoverStyle(ByVal style As System.Web.UI.WebControls.Style)
+        style.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
+        style.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
+        style.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Width = New System.Web.UI.WebControls.Unit(135, System.Web.UI.WebControls.UnitType.Pixel)
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control11(ByVal __ctrl As System.Web.UI.WebControls.Style)
-        __ctrl.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
-        __ctrl.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
-        __ctrl.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
-        __ctrl.Width = New System.Web.UI.WebControls.Unit(250, System.Web.UI.WebControls.UnitType.Pixel)
+    Private Sub BuildMenuDynamicHoverStyle(ByVal style As System.Web.UI.WebControls.Style)
+        style.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
+        style.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
+        style.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
+        style.Width = New System.Web.UI.WebControls.Unit(250, System.Web.UI.WebControls.UnitType.Pixel)
     End Sub
     
     ''' <summary>
@@ -197,7 +197,7 @@ Public Class CP
     ''' colour (51,51,51), the missing back colour and the 250-pixel dynamic hover width.
     ''' </summary>
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control7(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildMenuSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.Menu
         __ctrl = CType(ctrl,System.Web.UI.WebControls.Menu)
         __ctrl.Orientation = System.Web.UI.WebControls.Orientation.Horizontal
@@ -212,15 +212,15 @@ Public Class CP
         __ctrl.Visible = false
         __ctrl.DynamicMenuItemStyle.CssClass = "menuItem"
         __ctrl.StaticMenuItemStyle.CssClass = "menuItem"
-        Me.__BuildControl__control8(__ctrl.StaticMenuItemStyle)
-        Me.__BuildControl__control9(__ctrl.DynamicMenuItemStyle)
-        Me.__BuildControl__control10(__ctrl.StaticHoverStyle)
-        Me.__BuildControl__control11(__ctrl.DynamicHoverStyle)
+        Me.BuildMenuStaticItemStyle(__ctrl.StaticMenuItemStyle)
+        Me.BuildMenuDynamicItemStyle(__ctrl.DynamicMenuItemStyle)
+        Me.BuildMenuStaticHoverStyle(__ctrl.StaticHoverStyle)
+        Me.BuildMenuDynamicHoverStyle(__ctrl.DynamicHoverStyle)
         Return __ctrl
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control12(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildTextBoxSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.TextBox
         __ctrl = CType(ctrl,System.Web.UI.WebControls.TextBox)
         ' The simple skins only assign a CSS class. The look comes from the linked sheets, so
@@ -230,7 +230,7 @@ Public Class CP
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control13(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildLabelSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.Label
         __ctrl = CType(ctrl,System.Web.UI.WebControls.Label)
         __ctrl.CssClass = "all"
@@ -238,7 +238,7 @@ Public Class CP
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control14(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildPanelSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.Panel
         __ctrl = CType(ctrl,System.Web.UI.WebControls.Panel)
         __ctrl.CssClass = "all"
@@ -246,7 +246,7 @@ Public Class CP
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control15(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildButtonSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.Button
         __ctrl = CType(ctrl,System.Web.UI.WebControls.Button)
         __ctrl.CssClass = "btn"
@@ -254,7 +254,7 @@ Public Class CP
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control16(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildDropDownListSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.DropDownList
         __ctrl = CType(ctrl,System.Web.UI.WebControls.DropDownList)
         __ctrl.CssClass = "combo"
@@ -262,7 +262,7 @@ Public Class CP
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control17(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildFileUploadSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.FileUpload
         __ctrl = CType(ctrl,System.Web.UI.WebControls.FileUpload)
         ' FileUpload shares the drop-down's "combo" class, so both inputs render alike.
@@ -271,7 +271,7 @@ Public Class CP
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control18(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildHeaderTextLabelSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.Label
         __ctrl = CType(ctrl,System.Web.UI.WebControls.Label)
         __ctrl.CssClass = "headertext"
@@ -279,28 +279,28 @@ Public Class CP
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control20(ByVal __ctrl As System.Web.UI.WebControls.TableItemStyle)
-        __ctrl.BackColor = System.Drawing.Color.FromArgb(CType(CType(26, Byte), Integer), CType(CType(47, Byte), Integer), CType(CType(76, Byte), Integer))
-        __ctrl.Font.Bold = true
-        __ctrl.ForeColor = System.Drawing.Color.White
-        __ctrl.Font.Size = New System.Web.UI.WebControls.FontUnit(New System.Web.UI.WebControls.Unit(12, System.Web.UI.WebControls.UnitType.Pixel))
+    Private Sub BuildGridViewHeaderStyle(ByVal style As System.Web.UI.WebControls.TableItemStyle)
+        style.BackColor = System.Drawing.Color.FromArgb(CType(CType(26, Byte), Integer), CType(CType(47, Byte), Integer), CType(CType(76, Byte), Integer))
+        style.Font.Bold = true
+        style.ForeColor = System.Drawing.Color.White
+        style.Font.Size = New System.Web.UI.WebControls.FontUnit(New System.Web.UI.WebControls.Unit(12, System.Web.UI.WebControls.UnitType.Pixel))
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control21(ByVal __ctrl As System.Web.UI.WebControls.TableItemStyle)
-        __ctrl.BackColor = System.Drawing.Color.White
-        __ctrl.ForeColor = System.Drawing.Color.FromArgb(CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer))
-        __ctrl.CssClass = "all"
+    Private Sub BuildGridViewRowStyle(ByVal style As System.Web.UI.WebControls.TableItemStyle)
+        style.BackColor = System.Drawing.Color.White
+        style.ForeColor = System.Drawing.Color.FromArgb(CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer))
+        style.CssClass = "all"
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Sub __BuildControl__control22(ByVal __ctrl As System.Web.UI.WebControls.TableItemStyle)
-        __ctrl.BackColor = System.Drawing.Color.White
-        __ctrl.ForeColor = System.Drawing.Color.FromArgb(CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer))
+    Private Sub BuildGridViewAlternatingRowStyle(ByVal style As System.Web.UI.WebControls.TableItemStyle)
+        style.BackColor = System.Drawing.Color.White
+        style.ForeColor = System.Drawing.Color.FromArgb(CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer))
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Private Function __BuildControl__control19(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
+    Private Function BuildGridViewSkin(ByVal ctrl As System.Web.UI.Control) As System.Web.UI.Control
         Dim __ctrl As System.Web.UI.WebControls.GridView
         __ctrl = CType(ctrl,System.Web.UI.WebControls.GridView)
         __ctrl.BackColor = System.Drawing.Color.White
@@ -314,11 +314,11 @@ Public Class CP
         __ctrl.ForeColor = System.Drawing.Color.Black
         __ctrl.GridLines = System.Web.UI.WebControls.GridLines.Vertical
         ' Dark blue (26,47,76) header with bold white 12-pixel text.
-        Me.__BuildControl__control20(__ctrl.HeaderStyle)
+        Me.BuildGridViewHeaderStyle(__ctrl.HeaderStyle)
         ' Plain rows carry the "all" class. The alternating style sets only colours, so both row
         ' kinds come out white with (51,51,51) text.
-        Me.__BuildControl__control21(__ctrl.RowStyle)
-        Me.__BuildControl__control22(__ctrl.AlternatingRowStyle)
+        Me.BuildGridViewRowStyle(__ctrl.RowStyle)
+        Me.BuildGridViewAlternatingRowStyle(__ctrl.AlternatingRowStyle)
         Return __ctrl
     End Function
 End Class
