@@ -104,9 +104,9 @@ Public Class CP
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Private Sub BuildReportsMenuStaticHoverStyle(ByVal style As System.Web.UI.WebControls.Style)
-        ' FromArgb with three components gives an opaque colour (alpha 255). Each value goes
-        ' through Byte, so anything outside 0 to 255 fails at the conversion instead of wrapping.
-        style.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
+        ' FromArgb with three components gives an opaque colour (alpha 255). A value outside
+        ' 0 to 255 throws rather than wrapping.
+        style.BorderColor = System.Drawing.Color.FromArgb(40, 78, 152)
         style.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
         ' The width is 0, so the solid style and colour draw nothing unless a page or style sheet
         ' sets a width.
@@ -117,7 +117,7 @@ Public Class CP
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Private Sub BuildReportsMenuDynamicHoverStyle(ByVal style As System.Web.UI.WebControls.Style)
-        style.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
+        style.BorderColor = System.Drawing.Color.FromArgb(40, 78, 152)
         style.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
         style.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
         style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
@@ -133,9 +133,9 @@ Public Class CP
         Dim __ctrl As System.Web.UI.WebControls.Menu
         __ctrl = CType(ctrl,System.Web.UI.WebControls.Menu)
         __ctrl.Orientation = System.Web.UI.WebControls.Orientation.Horizontal
-        __ctrl.BackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(252, Byte), Integer), CType(CType(252, Byte), Integer))
+        __ctrl.BackColor = System.Drawing.Color.FromArgb(252, 252, 252)
         __ctrl.Font.Bold = true
-        __ctrl.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(102, Byte), Integer), CType(CType(153, Byte), Integer))
+        __ctrl.ForeColor = System.Drawing.Color.FromArgb(0, 102, 153)
         __ctrl.Font.Names = New String() {"Verdana"}
         ' An 11-pixel size is passed as a FontUnit, so it renders as a pixel size rather than a
         ' named size.
@@ -176,7 +176,7 @@ Public Class CP
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Private Sub BuildMenuStaticHoverStyle(ByVal style As System.Web.UI.WebControls.Style)
-        style.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
+        style.BorderColor = System.Drawing.Color.FromArgb(40, 78, 152)
         style.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
         style.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
         style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
@@ -185,7 +185,7 @@ Public Class CP
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Private Sub BuildMenuDynamicHoverStyle(ByVal style As System.Web.UI.WebControls.Style)
-        style.BorderColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(78, Byte), Integer), CType(CType(152, Byte), Integer))
+        style.BorderColor = System.Drawing.Color.FromArgb(40, 78, 152)
         style.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
         style.BorderWidth = New System.Web.UI.WebControls.Unit(0, System.Web.UI.WebControls.UnitType.Pixel)
         style.Height = New System.Web.UI.WebControls.Unit(20, System.Web.UI.WebControls.UnitType.Pixel)
@@ -202,7 +202,7 @@ Public Class CP
         __ctrl = CType(ctrl,System.Web.UI.WebControls.Menu)
         __ctrl.Orientation = System.Web.UI.WebControls.Orientation.Horizontal
         __ctrl.Font.Bold = true
-        __ctrl.ForeColor = System.Drawing.Color.FromArgb(CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer))
+        __ctrl.ForeColor = System.Drawing.Color.FromArgb(51, 51, 51)
         __ctrl.Font.Names = New String() {"Verdana"}
         __ctrl.Font.Size = New System.Web.UI.WebControls.FontUnit(New System.Web.UI.WebControls.Unit(11, System.Web.UI.WebControls.UnitType.Pixel))
         __ctrl.StaticEnableDefaultPopOutImage = false
@@ -280,7 +280,7 @@ Public Class CP
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Private Sub BuildGridViewHeaderStyle(ByVal style As System.Web.UI.WebControls.TableItemStyle)
-        style.BackColor = System.Drawing.Color.FromArgb(CType(CType(26, Byte), Integer), CType(CType(47, Byte), Integer), CType(CType(76, Byte), Integer))
+        style.BackColor = System.Drawing.Color.FromArgb(26, 47, 76)
         style.Font.Bold = true
         style.ForeColor = System.Drawing.Color.White
         style.Font.Size = New System.Web.UI.WebControls.FontUnit(New System.Web.UI.WebControls.Unit(12, System.Web.UI.WebControls.UnitType.Pixel))
@@ -289,14 +289,14 @@ Public Class CP
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Private Sub BuildGridViewRowStyle(ByVal style As System.Web.UI.WebControls.TableItemStyle)
         style.BackColor = System.Drawing.Color.White
-        style.ForeColor = System.Drawing.Color.FromArgb(CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer))
+        style.ForeColor = System.Drawing.Color.FromArgb(51, 51, 51)
         style.CssClass = "all"
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Private Sub BuildGridViewAlternatingRowStyle(ByVal style As System.Web.UI.WebControls.TableItemStyle)
         style.BackColor = System.Drawing.Color.White
-        style.ForeColor = System.Drawing.Color.FromArgb(CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(51, Byte), Integer))
+        style.ForeColor = System.Drawing.Color.FromArgb(51, 51, 51)
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
@@ -306,7 +306,7 @@ Public Class CP
         __ctrl.BackColor = System.Drawing.Color.White
         ' A light grey (242,242,242) one-pixel frame. With GridLines set to Vertical, only column
         ' separators are drawn inside the grid.
-        __ctrl.BorderColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
+        __ctrl.BorderColor = System.Drawing.Color.FromArgb(242, 242, 242)
         __ctrl.BorderStyle = System.Web.UI.WebControls.BorderStyle.Solid
         __ctrl.BorderWidth = New System.Web.UI.WebControls.Unit(1, System.Web.UI.WebControls.UnitType.Pixel)
         ' Four pixels of padding inside every cell, header included.
